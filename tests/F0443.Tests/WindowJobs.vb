@@ -220,7 +220,10 @@ Public Class WindowJobs
             Dim since = Mark()
             Pump(4000)
             Assert.DoesNotContain("closed", Shown(serial, since))
-            Pump(1500)
+            Dim watch = Diagnostics.Stopwatch.StartNew()
+            While Shown(serial, since).Count = 0 AndAlso watch.ElapsedMilliseconds < 3000
+                Pump(50)
+            End While
             Assert.Equal({"closed"}, Shown(serial, since))
             Assert.False(f.tmrAutoClose.Enabled)
             Choose(f.cbDSA2_A, 2)
