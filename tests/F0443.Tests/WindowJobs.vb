@@ -163,12 +163,11 @@ Public Class WindowJobs
     End Sub
 
     ''' <summary>
-    ''' The kinds of write that reached a device: select line or chip select (low), GPIO (high),
-    ''' serial word (spi).
+    ''' The GPIO (high) and serial word (spi) writes that reached a device, in order.
     ''' </summary>
     Private Shared Function Writes(device As String, since As Integer) As String
         Return String.Join(" ", Shown(device, since).Select(Function(l) l.Split(" "c)(0)).
-            Where(Function(k) k = "high" OrElse k = "spi").Select(Function(k) k))
+            Where(Function(k) k = "high" OrElse k = "spi"))
     End Function
 
     <Fact>
