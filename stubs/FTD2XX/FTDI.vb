@@ -144,15 +144,18 @@ Public Class FTDI
     End Function
 
     ''' <summary>
-    ''' Open and still plugged in: a pulled board fails every call made through its handle.
+    ''' Open and still plugged in: once an enumeration has found the board pulled, every call made
+    ''' through its handle fails. The boards file is read only at enumeration and open.
     ''' </summary>
     Private Function Reachable() As FT_STATUS
         If _channel Is Nothing Then
             Return FT_STATUS.FT_DEVICE_NOT_OPENED
         End If
-        If Not ConnectedSerials().Contains(_serial) Then
-            Return FT_STATUS.FT_IO_ERROR
-        End If
+        SyncLock Channels
+            If Not Channels.ContainsKey(_serial) OrElse Channels(_serial) IsNot _channel Then
+                Return FT_STATUS.FT_IO_ERROR
+            End If
+        End SyncLock
         Return FT_STATUS.FT_OK
     End Function
 
