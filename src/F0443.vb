@@ -133,10 +133,14 @@ Public Class F0443
         Me.IoConfiguration = IoConfiguration
         Me.IoLevelShifterConfiguration = IoLevelShifterConfiguration
 
+        ' The idle values are worked out first, so that ConfigurePort has them even when the
+        ' interfaces are only created later by Open.
+        Me.calculateGpioDefaultIdleValues()
+
         ' Constructor failures are not rethrown. The message prefix picks the hint shown, and
-        ' HasValidDriverHandle is cleared, which also skips the idle-value setup. If the first
-        ' constructor throws, neither interface is set, and Open later creates them from the
-        ' stored configurations.
+        ' HasValidDriverHandle is cleared, which also skips handing the idle values to the
+        ' interfaces. If the first constructor throws, neither interface is set, and Open later
+        ' creates them from the stored configurations.
         Try
             Me.IoInterface = New FtdiMpsseSpi(IoConfiguration)
             Me.IoInterfaceLevShift = New FtdiMpsseSpi(IoLevelShifterConfiguration)
@@ -155,7 +159,6 @@ Public Class F0443
         End Try
 
         If Me.HasValidDriverHandle Then
-            Me.calculateGpioDefaultIdleValues()
             Me.IoInterface.FT_MPSSE_HIGH_BUS_IDLE_VALUE = Me.PORT_C_IDLE_VALUE
             Me.IoInterface.FT_MPSSE_HIGH_BUS_IDLE_DIR = PORT_C_DIRECTION
             Me.IoInterface.FT_MPSSE_LOW_BUS_IDLE_VALUE = Me.PORT_D_IDLE_VALUE

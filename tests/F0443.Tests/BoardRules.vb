@@ -98,6 +98,12 @@ Public Class BoardRules
         Assert.Equal(0UI, count)
         Assert.Empty(chip.GetSerialNumberArrayConfiguredDeviceType())
         Assert.StartsWith("Failed to load FTD2XX.DLL", OpenChipFails(chip))
+
+        ' Once the driver is there, Open configures the board with chip select idle high.
+        Dim serial = PlugBoards(1)(0)
+        chip.Open(True)
+        Assert.Equal("low pins=08 dir=FF", Shown(serial & "A").Last(Function(l) l.StartsWith("low pins=")))
+        chip.Close()
     End Sub
 
     Private Shared Function OpenSpi(serial As String) As FtdiMpsseSpi
