@@ -630,7 +630,7 @@ Partial Class Form1
         '
         Me.cbDSA3_B.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.cbDSA3_B.FormattingEnabled = True
-        Me.cbDSA3_B.Items.AddRange(New Object() {"0dB", "1dB", "2dB", "3dB", "4dB", "5dB", "6dB", "7dB", "8dB", "9dB", "10dB", "11dB", "12dB", "13dB", "14dB", "15dB", "16dB", "17dB", "18dB", "19dB", "20dB", "21dB", "22dB", "23dB", "24dB", "25dB", "26dB", "27dB", "28dB", "29dB"})
+        Me.cbDSA3_B.Items.AddRange(New Object() {"0dB", "6dB", "12dB", "18dB"})
         Me.cbDSA3_B.Location = New System.Drawing.Point(438, 379)
         Me.cbDSA3_B.Name = "cbDSA3_B"
         Me.cbDSA3_B.Size = New System.Drawing.Size(67, 21)
@@ -640,7 +640,7 @@ Partial Class Form1
         '
         Me.cbDSA2_B.Anchor = System.Windows.Forms.AnchorStyles.None
         Me.cbDSA2_B.FormattingEnabled = True
-        Me.cbDSA2_B.Items.AddRange(New Object() {"0dB", "6dB", "12dB", "18dB"})
+        Me.cbDSA2_B.Items.AddRange(New Object() {"0dB", "1dB", "2dB", "3dB", "4dB", "5dB", "6dB", "7dB", "8dB", "9dB", "10dB", "11dB", "12dB", "13dB", "14dB", "15dB", "16dB", "17dB", "18dB", "19dB", "20dB", "21dB", "22dB", "23dB", "24dB", "25dB", "26dB", "27dB", "28dB", "29dB"})
         Me.cbDSA2_B.Location = New System.Drawing.Point(350, 379)
         Me.cbDSA2_B.Name = "cbDSA2_B"
         Me.cbDSA2_B.Size = New System.Drawing.Size(67, 21)
