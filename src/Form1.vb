@@ -198,12 +198,12 @@ Public Class Form1
                     If _f0443.isOpen Then
                         _f0443.Close()
                     End If
+                    ' The count is stored before the rescan. If the serial lookup fails, the
+                    ' rescan resets it, so the next tick sees a change again and retries.
+                    _connectedInterfaceCount = Int(m_ulNumDevs)
                     ' Refilling the list sets SelectedIndex, which runs
                     ' cbAdapterSerialNumbers_SelectedIndexChanged and reopens the board.
                     UpdateInterfaceSerialNumberComboBox()
-                    ' The count is stored only after the rescan. If the rescan throws, the next
-                    ' tick sees the change again and retries.
-                    _connectedInterfaceCount = Int(m_ulNumDevs)
                 End If
             Else
                 'Device does not have a valid USB Driver... This likely happened to due to a power management lapse.
@@ -237,8 +237,9 @@ Public Class Form1
             availableSerialNumbers = _f0443.GetSerialNumberArrayConfiguredDeviceType()
         Catch ex As Exception
             ' A failed lookup is treated like an empty list: the form shows "None" and clears
-            ' VALID_ADAPTER_CONNECTED.
+            ' VALID_ADAPTER_CONNECTED. The count is reset so that the next poll looks again.
             availableSerialNumbers = New String(-1) {}
+            _connectedInterfaceCount = -1
         End Try
 
         'Actions with a valid serial number
