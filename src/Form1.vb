@@ -251,11 +251,12 @@ Public Class Form1
                 cbAdapterSerialNumbers.Items.Add(st)
             Next
 
+            ' This must be True before the selection below opens the board and before
+            ' btnUpdateAll_Click, which return early otherwise.
+            VALID_ADAPTER_CONNECTED = True
+
             'Set the selection to the first enumerated device serial number
             cbAdapterSerialNumbers.SelectedIndex = 0
-
-            ' This must be True before btnUpdateAll_Click below, which returns early otherwise.
-            VALID_ADAPTER_CONNECTED = True
 
             'Notify the user a valid USB interface board has been detected
             toolStrLblConnectionStatus.Text = MESSAGE_CONNECTED_USB_BOARDS
@@ -350,6 +351,11 @@ Public Class Form1
 
     Private Sub cbAdapterSerialNumbers_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbAdapterSerialNumbers.SelectedIndexChanged
         If Not GUI_DISPLAYED Then
+            Return
+        End If
+
+        ' The list holds a placeholder, not a serial, while no board is detected.
+        If Not VALID_ADAPTER_CONNECTED Then
             Return
         End If
 

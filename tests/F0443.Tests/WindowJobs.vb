@@ -58,6 +58,7 @@ Public Class WindowJobs
             Assert.Equal({"None"}, f.cbAdapterSerialNumbers.Items.Cast(Of String))
             Assert.Equal("Please connect USB interface board.", f.toolStrLblConnectionStatus.Text)
             Assert.Equal("closed", Shown(serials(0) & "A").Last())
+            Assert.Empty(window.Boxes)
 
             SetBoards(serials(1))
             window.Poll()
@@ -72,7 +73,8 @@ Public Class WindowJobs
         PlugBoards(1)
         Environment.SetEnvironmentVariable(FTD2XX.FTDI.BOARDS_VARIABLE, Nothing)
         Using window As New MainWindow()
-            Assert.StartsWith("Failed to load FTD2XX.DLL", window.Boxes.First().Text)
+            window.Poll()
+            Assert.StartsWith("Failed to load FTD2XX.DLL", Assert.Single(window.Boxes).Text)
             Assert.Equal({"USB Interface Drivers Not Found"}, window.Form.cbAdapterSerialNumbers.Items.Cast(Of String))
             Assert.Equal("FTDI Drivers not found.  Please click the Help menu then select Install Drivers.", window.Form.toolStrLblConnectionStatus.Text)
         End Using
