@@ -42,7 +42,7 @@ Public Class Form1
         toolStrLblWebLink.Text = COMPANY_URL
 
         'Set default tab
-        tabMainForm.TabPages("tabPageRegisterView").Show()
+        tabMainForm.SelectedTab = tabMainForm.TabPages("tabPageRegisterView")
 
         'Set the hardware polling interval
         tmrDutConnection.Interval = USB_HARDWARE_SCAN_INTERVAL_MS
