@@ -220,7 +220,7 @@ Public Class FtdiMpsseSpi
         sendMpsseCommand(mpsseCmd, data, length, bytesReturned)
 
         If (bytesReturned.Length = 2) Then
-            If (bytesReturned(0) <> &HFAI And bytesReturned(1) <> &HAI) Then
+            If (bytesReturned(0) <> &HFAI Or bytesReturned(1) <> &HAI) Then
                 Throw New Exception("ftdiMpsseSpi.vb Error intializing MPSSE engine.")
             End If 'match for first sync succesful (bytesReturned = [FAi,Ai]
         End If 'check that both bytes received
@@ -282,13 +282,17 @@ Public Class FtdiMpsseSpi
         ' = 7.5 MHz.
         wValue = Convert.ToUInt32(Math.Floor(60000000 / (clockFreqMHz * 1000000) / 2 - 1))
 
+        ' The two bytes hold divisors 0 to &HFFFF only, which covers 30 MHz down to about
+        ' 0.000458 MHz; a slower request is refused.
+        If (wValue > &HFFFFI) Then
+            Throw New Exception(String.Format("ftdiMpsseSpi.vb: Min clock Frequency of {0:F6} required.", 60.0# / &H10000I / 2))
+        End If
+
         Dim data16(1) As Byte
 
         Array.Clear(data16, 0, data16.Length)
 
         data16(0) = wValue And &HFFI
-        ' The two bytes hold divisors 0 to &HFFFF only, which covers 30 MHz down to about
-        ' 0.000458 MHz.
         data16(1) = wValue >> 8
 
         mpsseCmd = &H86I
