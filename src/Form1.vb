@@ -200,7 +200,7 @@ Public Class Form1
                     End If
                     ' The count is stored before the rescan. If the serial lookup fails, the
                     ' rescan resets it, so the next tick sees a change again and retries.
-                    _connectedInterfaceCount = Int(m_ulNumDevs)
+                    _connectedInterfaceCount = CInt(m_ulNumDevs)
                     ' Refilling the list sets SelectedIndex, which runs
                     ' cbAdapterSerialNumbers_SelectedIndexChanged and reopens the board.
                     UpdateInterfaceSerialNumberComboBox()
@@ -285,8 +285,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -298,7 +297,7 @@ Public Class Form1
             _f0443.SelectedCommType = F0443.F0443CommType.Spi
 
             'Set the GPIO if configured and detected
-            Dim isI3CSelected As Boolean = Convert.ToBoolean(0)
+            Dim isI3CSelected As Boolean = False
 
             'Set the GPIO I3C/SPI Level Shifter Switching Signal
             Try
@@ -319,8 +318,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -335,7 +333,7 @@ Public Class Form1
             _f0443.SelectedCommType = F0443.F0443CommType.I3C
 
             'Set the GPIO if configured and detected
-            Dim isI3CSelected As Boolean = Convert.ToBoolean(1)
+            Dim isI3CSelected As Boolean = True
 
             'Set the GPIO I3C/SPI Level Shifter Switching Signal
             Try
@@ -384,8 +382,7 @@ Public Class Form1
         Try
             ' Only this path passes True. The Close above normally leaves the board shut, so this
             ' call reaches Open and the GPIO ports get configured for the newly selected board.
-            Dim confireGpioBoth As Boolean = True
-            openBoard(confireGpioBoth)
+            openBoard(True)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -414,8 +411,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -487,7 +483,7 @@ Public Class Form1
         End If
 
         'Bitfields & Data Widths
-        'MASS2A<206D>MASS0A0
+        'DSA2_A4:0 DSA0_A0 AMP1_A0
         Dim chipAddress As Byte = Convert.ToByte(Me.cbChipAddress.Items(Me.cbChipAddress.SelectedIndex))
         ' Each digital combobox must have a selection. These reads come before the Try, and a
         ' SelectedIndex of -1 makes Items throw.
@@ -497,8 +493,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -510,9 +505,9 @@ Public Class Form1
         tmrAutoClose.Enabled = False
 
         Try
-            ' Channel argument 0 addresses channel A. The field order DSA2, DSA0, AMP1 follows the
+            ' PATH_A_BYTE addresses channel A. The field order DSA2, DSA0, AMP1 follows the
             ' bit layout noted above.
-            _f0443.writeSerialByteSpi(chipAddress, 0, digDSA2Selection, digDSA0Selection, digAMP1Selection)
+            _f0443.writeSerialByteSpi(chipAddress, F0443.PATH_A_BYTE, digDSA2Selection, digDSA0Selection, digAMP1Selection)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to write the serial word to the USB Interface board.")
@@ -523,7 +518,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Same as channel A, using the B comboboxes and channel argument 1.
+    ''' Same as channel A, using the B comboboxes and PATH_B_BYTE.
     ''' </summary>
     Private Sub SerialPortB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbRegDig_DSA2_B.SelectedIndexChanged, cbRegDig_DSA0_B.SelectedIndexChanged, cbRegDig_AMP1_B.SelectedIndexChanged
         If Not GUI_DISPLAYED Then
@@ -539,7 +534,7 @@ Public Class Form1
         End If
 
         'Bitfields & Data Widths
-        'MASS2B<20>MASS0B0
+        'DSA2_B4:0 DSA0_B0 AMP1_B0
         Dim chipAddress As Byte = Convert.ToByte(Me.cbChipAddress.Items(Me.cbChipAddress.SelectedIndex))
         Dim digDSA2Selection As Byte = DirectCast(cbRegDig_DSA2_B.Items(cbRegDig_DSA2_B.SelectedIndex), KeyValuePair(Of Byte, String)).Key
         Dim digDSA0Selection As Byte = DirectCast(cbRegDig_DSA0_B.Items(cbRegDig_DSA0_B.SelectedIndex), KeyValuePair(Of Byte, String)).Key
@@ -547,8 +542,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -560,7 +554,7 @@ Public Class Form1
         tmrAutoClose.Enabled = False
 
         Try
-            _f0443.writeSerialByteSpi(chipAddress, 1, digDSA2Selection, digDSA0Selection, digAMP1Selection)
+            _f0443.writeSerialByteSpi(chipAddress, F0443.PATH_B_BYTE, digDSA2Selection, digDSA0Selection, digAMP1Selection)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to write the serial word to the USB Interface board.")
@@ -592,8 +586,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -637,8 +630,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -682,8 +674,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -724,8 +715,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -770,8 +760,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
@@ -812,8 +801,7 @@ Public Class Form1
 
         'Configure and open the F0443 if a USB Interface board is detected
         Try
-            Dim confireGpioBoth As Boolean = False
-            openBoard(confireGpioBoth)
+            openBoard(False)
         Catch ex As Exception
             Using New CenteredMessageBox(Me)
                 MessageBox.Show("Unable to open the USB Interface board.")
