@@ -68,14 +68,14 @@ Public Class F0443
     Private PORT_C_IDLE_VALUE As Byte
     Private PORT_D_IDLE_VALUE As Byte
 
-    Private Const PORT_C_DIRECTION As Byte = CByte(255)
-    Private Const PORT_D_DIRECTION As Byte = CByte(255)
+    Private Const PORT_C_DIRECTION As Byte = 255
+    Private Const PORT_D_DIRECTION As Byte = 255
 
-    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_HIGH_BUS_IDLE_VALUE As Byte = CByte(255)
-    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_HIGH_BUS_IDLE_DIR As Byte = CByte(255)
+    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_HIGH_BUS_IDLE_VALUE As Byte = 255
+    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_HIGH_BUS_IDLE_DIR As Byte = 255
 
-    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_LOW_BUS_IDLE_VALUE As Byte = CByte(255)
-    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_LOW_BUS_IDLE_DIR As Byte = CByte(255)
+    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_LOW_BUS_IDLE_VALUE As Byte = 255
+    Private Const DEFAULT_FT_MPSSE_LEV_SHIFT_LOW_BUS_IDLE_DIR As Byte = 255
 
 #End Region
 
@@ -394,59 +394,59 @@ Public Class F0443
     ''' bits sent, and DSA3 offers 0 to 3 for its two pins.
     ''' </summary>
     Private Sub CreateBitFields()
-        AddBitField(Me.DSA0A, CByte(0))
-        AddBitFieldValue(Me.DSA0A, CByte(0), "0dB")
-        AddBitFieldValue(Me.DSA0A, CByte(1), "6dB")
+        AddBitField(Me.DSA0A, 0)
+        AddBitFieldValue(Me.DSA0A, 0, "0dB")
+        AddBitFieldValue(Me.DSA0A, 1, "6dB")
 
-        AddBitField(Me.DSA0B, CByte(0))
-        AddBitFieldValue(Me.DSA0B, CByte(0), "0dB")
-        AddBitFieldValue(Me.DSA0B, CByte(1), "6dB")
+        AddBitField(Me.DSA0B, 0)
+        AddBitFieldValue(Me.DSA0B, 0, "0dB")
+        AddBitFieldValue(Me.DSA0B, 1, "6dB")
 
-        AddBitField(Me.DSA1A, CByte(0))
-        AddBitFieldValue(Me.DSA1A, CByte(0), "0dB")
-        AddBitFieldValue(Me.DSA1A, CByte(1), "6dB")
+        AddBitField(Me.DSA1A, 0)
+        AddBitFieldValue(Me.DSA1A, 0, "0dB")
+        AddBitFieldValue(Me.DSA1A, 1, "6dB")
 
-        AddBitField(Me.DSA1B, CByte(0))
-        AddBitFieldValue(Me.DSA1B, CByte(0), "0dB")
-        AddBitFieldValue(Me.DSA1B, CByte(1), "6dB")
+        AddBitField(Me.DSA1B, 0)
+        AddBitFieldValue(Me.DSA1B, 0, "0dB")
+        AddBitFieldValue(Me.DSA1B, 1, "6dB")
 
-        AddBitField(Me.DSA2A, CByte(0))
+        AddBitField(Me.DSA2A, 0)
         For i = CByte(0) To CByte(29)
             AddBitFieldValue(Me.DSA2A, i, String.Format("{0:D}dB", i))
         Next
 
-        AddBitField(Me.DSA2B, CByte(0))
+        AddBitField(Me.DSA2B, 0)
         For i = CByte(0) To CByte(29)
             AddBitFieldValue(Me.DSA2B, i, String.Format("{0:D}dB", i))
         Next
 
-        AddBitField(Me.DSA3A, CByte(0))
-        AddBitFieldValue(Me.DSA3A, CByte(0), "0dB")
-        AddBitFieldValue(Me.DSA3A, CByte(1), "6dB")
-        AddBitFieldValue(Me.DSA3A, CByte(2), "12dB")
-        AddBitFieldValue(Me.DSA3A, CByte(3), "18dB")
+        AddBitField(Me.DSA3A, 0)
+        AddBitFieldValue(Me.DSA3A, 0, "0dB")
+        AddBitFieldValue(Me.DSA3A, 1, "6dB")
+        AddBitFieldValue(Me.DSA3A, 2, "12dB")
+        AddBitFieldValue(Me.DSA3A, 3, "18dB")
 
-        AddBitField(Me.DSA3B, CByte(0))
-        AddBitFieldValue(Me.DSA3B, CByte(0), "0dB")
-        AddBitFieldValue(Me.DSA3B, CByte(1), "6dB")
-        AddBitFieldValue(Me.DSA3B, CByte(2), "12dB")
-        AddBitFieldValue(Me.DSA3B, CByte(3), "18dB")
+        AddBitField(Me.DSA3B, 0)
+        AddBitFieldValue(Me.DSA3B, 0, "0dB")
+        AddBitFieldValue(Me.DSA3B, 1, "6dB")
+        AddBitFieldValue(Me.DSA3B, 2, "12dB")
+        AddBitFieldValue(Me.DSA3B, 3, "18dB")
 
-        AddBitField(Me.AMP1BYPASSA, CByte(0))
-        AddBitFieldValue(Me.AMP1BYPASSA, CByte(0), "Bypass_Off")
-        AddBitFieldValue(Me.AMP1BYPASSA, CByte(1), "Bypass_On")
+        AddBitField(Me.AMP1BYPASSA, 0)
+        AddBitFieldValue(Me.AMP1BYPASSA, 0, "Bypass_Off")
+        AddBitFieldValue(Me.AMP1BYPASSA, 1, "Bypass_On")
 
-        AddBitField(Me.AMP1BYPASSB, CByte(0))
-        AddBitFieldValue(Me.AMP1BYPASSB, CByte(0), "Bypass_Off")
-        AddBitFieldValue(Me.AMP1BYPASSB, CByte(1), "Bypass_On")
+        AddBitField(Me.AMP1BYPASSB, 0)
+        AddBitFieldValue(Me.AMP1BYPASSB, 0, "Bypass_Off")
+        AddBitFieldValue(Me.AMP1BYPASSB, 1, "Bypass_On")
 
-        AddBitField(Me.STANDBYA, CByte(0))
-        AddBitFieldValue(Me.STANDBYA, CByte(0), "Power_On")
-        AddBitFieldValue(Me.STANDBYA, CByte(1), "Standby")
+        AddBitField(Me.STANDBYA, 0)
+        AddBitFieldValue(Me.STANDBYA, 0, "Power_On")
+        AddBitFieldValue(Me.STANDBYA, 1, "Standby")
 
-        AddBitField(Me.STANDBYB, CByte(0))
-        AddBitFieldValue(Me.STANDBYB, CByte(0), "Power_On")
-        AddBitFieldValue(Me.STANDBYB, CByte(1), "Standby")
+        AddBitField(Me.STANDBYB, 0)
+        AddBitFieldValue(Me.STANDBYB, 0, "Power_On")
+        AddBitFieldValue(Me.STANDBYB, 1, "Standby")
 
     End Sub
 
@@ -468,26 +468,22 @@ Public Class F0443
         Me.BitFields(fieldName).AddBitFieldValue(digitalValue, enumString)
     End Sub
 
-    ''' <summary>
-    ''' These bit numbers repeat the GPIO_*_BIT_NUMBER constants: select on port D bit 2, standby
-    ''' A/B and DSA1 A/B on port C bits 0 to 3. Moving a pin means changing both.
-    ''' </summary>
     Public Sub SetGpioSpiI3CSelect(ByRef value As Boolean)
-        Me.IoInterface.SetPortDLowByteBitValue(value, CByte(2))
+        Me.IoInterface.SetPortDLowByteBitValue(value, GPIO_SPI_I3C_SEL_BIT_NUMBER)
     End Sub
 
     Public Sub SetGpioStdbyA(ByRef value As Boolean)
-        Me.IoInterface.SetPortCHighByteBitValue(value, CByte(0))
+        Me.IoInterface.SetPortCHighByteBitValue(value, GPIO_STBY_A_BIT_NUMBER)
     End Sub
 
     Public Sub SetGpioStdbyB(ByRef value As Boolean)
-        Me.IoInterface.SetPortCHighByteBitValue(value, CByte(1))
+        Me.IoInterface.SetPortCHighByteBitValue(value, GPIO_STBY_B_BIT_NUMBER)
     End Sub
     Public Sub SetGpioDsa1A(ByRef value As Boolean)
-        Me.IoInterface.SetPortCHighByteBitValue(value, CByte(2))
+        Me.IoInterface.SetPortCHighByteBitValue(value, GPIO_DSA1_A_BIT_NUMBER)
     End Sub
     Public Sub SetGpioDsa1B(ByRef value As Boolean)
-        Me.IoInterface.SetPortCHighByteBitValue(value, CByte(3))
+        Me.IoInterface.SetPortCHighByteBitValue(value, GPIO_DSA1_B_BIT_NUMBER)
     End Sub
 
     ''' <summary>
@@ -554,11 +550,6 @@ Public Class F0443
         Dim lowByte As Byte = Me.IoInterface.FT_MPSSE_LOW_BUS_IDLE_VALUE And Not chipSelect
         'We will want the MOSI bit set to the same value it is set to prior to this transfer when the transfer completes.
         Dim lowByteReturnValue As Byte = Me.IoInterface.FT_MPSSE_LOW_BUS_IDLE_VALUE
-        'This should always be zero, but we will make it zero just in case.
-        Dim cs1Value As Byte = CByte(Me.IoInterface.FT_MPSSE_LOW_BUS_IDLE_VALUE And 1)
-        'We will want the SCLK bit to be set to zero after the transfer and while the CS bit is still set low, 
-        'so we save off the current value.  Then, the next transfer action should be to set SCLK bit to zero.
-        Dim returnLowByte As Byte = Me.IoInterface.FT_MPSSE_LOW_BUS_IDLE_VALUE
 
         'Add 12 byte padding before the CS sequence and after so slave can see the CS (it takes a few bytes to activate it.)
         'Add 36 more bytes before the write to return SPI port to idle state.
@@ -570,7 +561,6 @@ Public Class F0443
         ' bound or stray zero bytes go out.
         Dim bytecount As UInt32 = 0
         Dim byteLength As UInt32
-        Dim sendCount As UInt32
 
         ' Each &H80 group sets the low-byte pins to a value and a direction; repeating it only
         ' holds chip select low longer before clocking. &H11 (17) then clocks the data bytes out
