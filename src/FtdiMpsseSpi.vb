@@ -168,7 +168,7 @@ Public Class FtdiMpsseSpi
         ' second call succeeds.
         Me.Status = Me.SetBitMode(&H0I, &H0I)
 
-        If Me.Status <> 0 Then
+        If Me.Status <> FTD2XX.FTDI.FT_STATUS.FT_OK Then
             Throw New Exception("ftdiMpsseSpi.vb Call to FTD2XX_NET.setBitMode returned error " + Me.Status.ToString)
         End If
 
@@ -213,7 +213,7 @@ Public Class FtdiMpsseSpi
 
         'first sync is for understanding of syncronisation
         data(0) = &HAI
-        ' &HAA is not a valid opcode. The MPSSE answers a bad command with &HFA followed by
+        ' &HA is not a valid opcode. The MPSSE answers a bad command with &HFA followed by
         ' that opcode, which shows it is in command mode.
         mpsseCmd = &HAI
 
