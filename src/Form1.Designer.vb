@@ -79,12 +79,12 @@ Partial Class Form1
         Me.TableLayoutPanel5 = New System.Windows.Forms.TableLayoutPanel()
         Me.cbRegDig_DSA2_B = New System.Windows.Forms.ComboBox()
         Me.cbRegVal_DSA2_B = New System.Windows.Forms.ComboBox()
-        Me.Label9 = New System.Windows.Forms.Label()
+        Me.lblRegName_DSA2_B = New System.Windows.Forms.Label()
         Me.cbRegDig_AMP1_A = New System.Windows.Forms.ComboBox()
         Me.cbRegDig_DSA1_A = New System.Windows.Forms.ComboBox()
         Me.cbRegVal_Standby_B = New System.Windows.Forms.ComboBox()
         Me.cbRegVal_Standby_A = New System.Windows.Forms.ComboBox()
-        Me.Label4 = New System.Windows.Forms.Label()
+        Me.lblRegName_Standby_A = New System.Windows.Forms.Label()
         Me.cbRegVal_DSA3_B = New System.Windows.Forms.ComboBox()
         Me.cbRegVal_AMP1_B = New System.Windows.Forms.ComboBox()
         Me.cbRegVal_DSA1_B = New System.Windows.Forms.ComboBox()
@@ -719,12 +719,12 @@ Partial Class Form1
         Me.TableLayoutPanel5.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 158.0!))
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegDig_DSA2_B, 2, 10)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegVal_DSA2_B, 1, 10)
-        Me.TableLayoutPanel5.Controls.Add(Me.Label9, 0, 10)
+        Me.TableLayoutPanel5.Controls.Add(Me.lblRegName_DSA2_B, 0, 10)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegDig_AMP1_A, 2, 3)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegDig_DSA1_A, 2, 2)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegVal_Standby_B, 1, 12)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegVal_Standby_A, 1, 6)
-        Me.TableLayoutPanel5.Controls.Add(Me.Label4, 0, 6)
+        Me.TableLayoutPanel5.Controls.Add(Me.lblRegName_Standby_A, 0, 6)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegVal_DSA3_B, 1, 11)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegVal_AMP1_B, 1, 9)
         Me.TableLayoutPanel5.Controls.Add(Me.cbRegVal_DSA1_B, 1, 8)
@@ -794,15 +794,15 @@ Partial Class Form1
         Me.cbRegVal_DSA2_B.Size = New System.Drawing.Size(98, 21)
         Me.cbRegVal_DSA2_B.TabIndex = 44
         '
-        'Label9
+        'lblRegName_DSA2_B
         '
-        Me.Label9.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Label9.AutoSize = True
-        Me.Label9.Location = New System.Drawing.Point(5, 311)
-        Me.Label9.Name = "Label9"
-        Me.Label9.Size = New System.Drawing.Size(83, 13)
-        Me.Label9.TabIndex = 43
-        Me.Label9.Text = "DSA2_B (Serial)"
+        Me.lblRegName_DSA2_B.Anchor = System.Windows.Forms.AnchorStyles.Left
+        Me.lblRegName_DSA2_B.AutoSize = True
+        Me.lblRegName_DSA2_B.Location = New System.Drawing.Point(5, 311)
+        Me.lblRegName_DSA2_B.Name = "lblRegName_DSA2_B"
+        Me.lblRegName_DSA2_B.Size = New System.Drawing.Size(83, 13)
+        Me.lblRegName_DSA2_B.TabIndex = 43
+        Me.lblRegName_DSA2_B.Text = "DSA2_B (Serial)"
         '
         'cbRegDig_AMP1_A
         '
@@ -840,15 +840,15 @@ Partial Class Form1
         Me.cbRegVal_Standby_A.Size = New System.Drawing.Size(98, 21)
         Me.cbRegVal_Standby_A.TabIndex = 28
         '
-        'Label4
+        'lblRegName_Standby_A
         '
-        Me.Label4.Anchor = System.Windows.Forms.AnchorStyles.Left
-        Me.Label4.AutoSize = True
-        Me.Label4.Location = New System.Drawing.Point(5, 187)
-        Me.Label4.Name = "Label4"
-        Me.Label4.Size = New System.Drawing.Size(114, 13)
-        Me.Label4.TabIndex = 27
-        Me.Label4.Text = "STANDBY_A (Parallel)"
+        Me.lblRegName_Standby_A.Anchor = System.Windows.Forms.AnchorStyles.Left
+        Me.lblRegName_Standby_A.AutoSize = True
+        Me.lblRegName_Standby_A.Location = New System.Drawing.Point(5, 187)
+        Me.lblRegName_Standby_A.Name = "lblRegName_Standby_A"
+        Me.lblRegName_Standby_A.Size = New System.Drawing.Size(114, 13)
+        Me.lblRegName_Standby_A.TabIndex = 27
+        Me.lblRegName_Standby_A.Text = "STANDBY_A (Parallel)"
         '
         'cbRegVal_DSA3_B
         '
@@ -1270,7 +1270,7 @@ Partial Class Form1
     Friend WithEvents cbRegVal_DSA1_A As ComboBox
     Friend WithEvents cbRegVal_Standby_B As ComboBox
     Friend WithEvents cbRegVal_Standby_A As ComboBox
-    Friend WithEvents Label4 As Label
+    Friend WithEvents lblRegName_Standby_A As Label
     Friend WithEvents cbRegDig_AMP1_A As ComboBox
     Friend WithEvents cbRegDig_DSA1_A As ComboBox
     Friend WithEvents cbRegDig_DSA0_A As ComboBox
@@ -1284,7 +1284,7 @@ Partial Class Form1
     Friend WithEvents cbRegDig_Standby_B As ComboBox
     Friend WithEvents cbRegDig_DSA2_B As ComboBox
     Friend WithEvents cbRegVal_DSA2_B As ComboBox
-    Friend WithEvents Label9 As Label
+    Friend WithEvents lblRegName_DSA2_B As Label
     Friend WithEvents cbStandby_B As ComboBox
     Friend WithEvents cbStandby_A As ComboBox
     Friend WithEvents lblStandby As Label
