@@ -1,8 +1,6 @@
-Imports F0443
-
 ''' <summary>
 ''' The rules and error paths under the jobs: F0443's word packing, the port C masks, the board
-''' configurations, and the FtdiMpsseSpi transfers that no window job reaches (J19).
+''' configurations, and the FtdiMpsseSpi transfers that no window job reaches.
 ''' </summary>
 Public Class BoardRules
 
@@ -116,7 +114,7 @@ Public Class BoardRules
     End Function
 
     <Fact>
-    Public Sub J19_OtherTransfersReachTheBoard()
+    Public Sub OtherTransfersReachTheBoard()
         Dim serial = PlugBoards(1)(0)
         Dim device = serial & "A"
         Dim spi = OpenSpi(serial)

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' One test a job of the main window, driven through Form1's controls and handlers, with what
 ''' reached the stand-in board's pins.
@@ -9,7 +7,7 @@ Public Class WindowJobs
     Private Const URL As String = "http://www.exampledevices.example"
 
     <Fact>
-    Public Sub J01_StartOpensTheMainWindowFilledAndPolling()
+    Public Sub StartOpensTheMainWindowFilledAndPolling()
         PlugBoards(1)
         Dim app = Global.F0443.My.MyProject.Application
         CallPrivate(app, "OnCreateMainForm")
@@ -40,7 +38,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J02_BoardDetectionFollowsTheBoardsPluggedIn()
+    Public Sub BoardDetectionFollowsTheBoardsPluggedIn()
         Dim serials = PlugBoards(2)
         Using window As New MainWindow()
             Dim f = window.Form
@@ -69,7 +67,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J02_MissingDriverIsShownInTheWindow()
+    Public Sub MissingDriverIsShownInTheWindow()
         PlugBoards(1)
         Environment.SetEnvironmentVariable(FTD2XX.FTDI.BOARDS_VARIABLE, Nothing)
         Using window As New MainWindow()
@@ -81,7 +79,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J03_PickingABoardReopensBothChannelsConfigured()
+    Public Sub PickingABoardReopensBothChannelsConfigured()
         Dim serials = PlugBoards(2)
         Using window As New MainWindow()
             Dim since = Mark()
@@ -98,7 +96,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J04_ProtocolDrivesTheSelectLine()
+    Public Sub ProtocolDrivesTheSelectLine()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             window.Form.rbCommI3C.Checked = True
@@ -109,7 +107,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J05_ChannelASerialWordFromEitherTab()
+    Public Sub ChannelASerialWordFromEitherTab()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             Dim f = window.Form
@@ -124,7 +122,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J06_ChannelBSerialWordTakesPathOne()
+    Public Sub ChannelBSerialWordTakesPathOne()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             Dim f = window.Form
@@ -138,7 +136,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J07_J08_J09_ParallelFieldsSetTheirPortCPinsOnly()
+    Public Sub ParallelFieldsSetTheirPortCPinsOnly()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             Dim f = window.Form
@@ -173,7 +171,7 @@ Public Class WindowJobs
     End Function
 
     <Fact>
-    Public Sub J10_UpdateAllWritesEveryValueInOrder()
+    Public Sub UpdateAllWritesEveryValueInOrder()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             Dim f = window.Form
@@ -190,7 +188,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J11_SetDefaultsRestoresEveryFieldThenWritesOnce()
+    Public Sub SetDefaultsRestoresEveryFieldThenWritesOnce()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             Dim f = window.Form
@@ -213,7 +211,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J12_BoardClosesFiveSecondsAfterLastAccessAndReopensOnWrite()
+    Public Sub BoardClosesFiveSecondsAfterLastAccessAndReopensOnWrite()
         Dim serial = PlugBoards(1)(0) & "A"
         Using window As New MainWindow()
             Dim f = window.Form
@@ -236,7 +234,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J13_J18_AboutShowsProductVersionAndUrlCentred()
+    Public Sub AboutShowsProductVersionAndUrlCentred()
         PlugBoards(1)
         Using window As New MainWindow()
             window.Form.AboutToolStripMenuItem.PerformClick()
@@ -252,7 +250,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J14_J15_HelpDialogsOpenModal()
+    Public Sub HelpDialogsOpenModal()
         PlugBoards(1)
         Using window As New MainWindow()
             window.Form.InstallIODriversToolStripMenuItem.PerformClick()
@@ -269,7 +267,7 @@ Public Class WindowJobs
     End Sub
 
     <Fact>
-    Public Sub J16_ExitAsksAndNoKeepsTheWindow()
+    Public Sub ExitAsksAndNoKeepsTheWindow()
         PlugBoards(1)
         Using window As New MainWindow()
             window.Reply = "No"
@@ -291,7 +289,7 @@ Public Class WindowJobs
     ''' PATH-folder/http:/host catches what the program opens.
     ''' </summary>
     <Fact>
-    Public Sub J17_WebLinkIsHandedToTheSystemAndAFailureIgnored()
+    Public Sub WebLinkIsHandedToTheSystemAndAFailureIgnored()
         PlugBoards(1)
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "opener" & Guid.NewGuid().ToString("N"))
         Dim opener = folder & "/" & URL.Replace("//", "/")
