@@ -3,9 +3,10 @@
 ''' them.
 ''' </summary>
 Public Class f0443ConnectionHelp
+    Inherits HelpDialog
 
-    Private Sub f0443ConnectionHelp_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        txtHelp.Text = String.Join(vbCrLf, {
+    Public Sub New()
+        MyBase.New("EVB Connections", 360, {
             "USB interface board (FT2232H)           EVB signal",
             "",
             "Channel A, port D (low byte)",
@@ -22,7 +23,6 @@ Public Class f0443ConnectionHelp
             "  bits 6-7                              DSA3_B",
             "Channel B",
             "  every pin driven high                 level shifter"})
-        txtHelp.Select(0, 0)
     End Sub
 
 End Class

@@ -2,9 +2,10 @@
 ''' Help > Install IO Drivers: how to install FTDI's D2XX driver for the USB interface board.
 ''' </summary>
 Public Class frmFtdiDriverHelp
+    Inherits HelpDialog
 
-    Private Sub frmFtdiDriverHelp_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        txtHelp.Text = String.Join(vbCrLf, {
+    Public Sub New()
+        MyBase.New("Install IO Drivers", 300, {
             "The USB interface board is an FTDI FT2232H. It needs FTDI's D2XX driver.",
             "",
             "1. Download the D2XX driver for your system from",
@@ -14,7 +15,6 @@ Public Class frmFtdiDriverHelp
             "4. Restart this program. The board's serial number shows under",
             "   USB Interface Serial Number and the status strip reads",
             "   ""USB interface board connected."""})
-        txtHelp.Select(0, 0)
     End Sub
 
 End Class

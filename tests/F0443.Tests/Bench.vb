@@ -119,7 +119,7 @@ Friend Class MainWindow
                 Dim choice = buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = Reply)
                 If choice Is Nothing Then choice = buttons.First()
                 choice.PerformClick()
-            ElseIf (TypeOf open Is Global.F0443.frmFtdiDriverHelp OrElse TypeOf open Is Global.F0443.f0443ConnectionHelp) AndAlso open.Visible Then
+            ElseIf TypeOf open Is Global.F0443.HelpDialog AndAlso open.Visible Then
                 Dialogs.Add(open)
                 DialogTexts.Add(String.Join(vbLf, open.Controls.OfType(Of TextBox)().Select(Function(t) t.Text)) & If(open.Modal, vbLf & "(modal)", ""))
                 open.Close()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmFtdiDriverHelp
+Partial Class HelpDialog
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -43,7 +43,7 @@ Partial Class frmFtdiDriverHelp
         Me.btnClose.Text = "Close"
         Me.btnClose.UseVisualStyleBackColor = True
         '
-        'frmFtdiDriverHelp
+        'HelpDialog
         '
         Me.AcceptButton = Me.btnClose
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -54,10 +54,10 @@ Partial Class frmFtdiDriverHelp
         Me.Controls.Add(Me.btnClose)
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "frmFtdiDriverHelp"
+        Me.Name = "HelpDialog"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "Install IO Drivers"
+        Me.Text = "Help"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
